@@ -34,7 +34,7 @@ Partial Public Class Form1
         ListView1.Columns.AddRange(colArray)
     End Sub
 
-    Private Sub ListView1_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub ListView1_DoubleClick(sender As Object, e As EventArgs) Handles ListView1.DoubleClick
         If ListView1.Items.Count = 0 Then
             Exit Sub
         End If
@@ -62,7 +62,7 @@ Partial Public Class Form1
         Label13.Text = listviewint & "件"
     End Sub
 
-    Private Sub ComboBox1_Click(sender As Object, e As EventArgs)
+    Private Sub ComboBox1_Click(sender As Object, e As EventArgs) Handles ComboBox1.Click
         Dim i As Integer = 2
         ComboBox1.Items.Clear()
         ' Names are read from row 2 down and stop at the first blank cell in column 1.

@@ -3,7 +3,7 @@ Imports Microsoft.Office.Interop
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub 確定処理ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 確定処理ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 確定処理ToolStripMenuItem.Click
         ' With an empty list nothing is asked and Excel is never started.
         If ListView1.Items.Count() = 0 Then
             Exit Sub

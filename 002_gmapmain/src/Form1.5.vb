@@ -54,36 +54,36 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
         If IsArray(mydata) Then
             myXLs.Parent.ActiveSheet.cells(mydata(4), 7).value = TextBox3.Text
         End If
 
     End Sub
 
-    Private Sub TextBox4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox4.TextChanged
         If IsArray(mydata) Then
             myXLs.Parent.ActiveSheet.cells(mydata(4), 8).value = TextBox4.Text
         End If
     End Sub
 
-    Private Sub TextBox5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox5.TextChanged
         If IsArray(mydata) Then
             myXLs.Parent.ActiveSheet.cells(mydata(4), 9).value = TextBox5.Text
         End If
     End Sub
 
-    Private Sub TextBox6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox6.TextChanged
         If IsArray(mydata) Then
             myXLs.Parent.ActiveSheet.cells(mydata(4), 10).value = TextBox6.Text
         End If
     End Sub
 
-    Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox7.TextChanged
         If IsArray(mydata) Then myXLs.Parent.ActiveSheet.cells(mydata(4), 11).value = TextBox7.Text
     End Sub
 
-    Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox8.TextChanged
         If IsArray(mydata) Then
             myXLs.Parent.ActiveSheet.cells(mydata(4), 12).value = TextBox8.Text
         End If
@@ -91,7 +91,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub 印刷ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 印刷ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 終了ToolStripMenuItem.Click
         WebBrowser1.Refresh()
         myXLs = Nothing
         ' After this ChDir, every relative path in the program resolves under the FTP folder.
@@ -105,7 +105,7 @@ Partial Public Class Form1
 
         Me.Close()        '終了
     End Sub
-    Private Sub 画像ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 画像ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 画像ToolStripMenuItem.Click
 
         Dim pd As New System.Drawing.Printing.PrintDocument
         AddHandler pd.PrintPage, AddressOf pd_PrintPage
@@ -150,7 +150,7 @@ Partial Public Class Form1
         ' a capture.
         e.Graphics.DrawImage(bmp, New Point(0, 0))
     End Sub
-    Private Sub 印刷ToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 印刷ToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 印刷ToolStripMenuItem.Click
 
         Dim pd As New System.Drawing.Printing.PrintDocument
         AddHandler pd.PrintPage, AddressOf pd_PrintPage
@@ -180,7 +180,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub 領域再表示ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 領域再表示ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 領域再表示ToolStripMenuItem.Click
         '画面2を作成し表示
         form2Instance = New Form2
         ' An owned form stays above its owner and minimizes and closes along with it.
