@@ -128,14 +128,14 @@ Public Class Range
         End Get
     End Property
 
-    ' An empty cell gives Nothing, as Excel's Empty.
+    ' An empty cell gives Nothing, as Excel's Empty; a value is kept as given, text as text.
     Public Property Value As Object
         Get
             If cell.IsEmpty() Then Return Nothing
             Return cell.Value
         End Get
         Set(value As Object)
-            cell.Value = value
+            cell.SetValue(value)
         End Set
     End Property
 
