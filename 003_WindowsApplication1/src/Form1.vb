@@ -158,7 +158,7 @@ System.Text.Encoding.GetEncoding("utf-8"))
         End If
     End Sub
 
-    Private Sub DateTimePicker1_TextChanged(sender As Object, e As System.EventArgs) Handles DateTimePicker1.TextChanged
+    Private Sub DateTimePicker1_TextChanged(sender As Object, e As System.EventArgs) Handles DateTimePicker1.TextChanged, DateTimePicker1.ValueChanged
 
         If IsArray(mydata) Then
 
@@ -301,7 +301,7 @@ XML_NAMESPACE
         Dim k As Integer = 3
 
 
-        Do Until xlApp.ActiveSheet.cells(k, 2).value = ""
+        Do Until CStr(xlApp.ActiveSheet.cells(k, 2).value) = ""
             'Placemark
             Dim PlacemarkElement As System.Xml.XmlElement
             PlacemarkElement = xmlDoc.CreateNode(
