@@ -3,6 +3,7 @@ using System.IO;
 using System.Net;
 using System.Net.Sockets;
 using System.Text;
+using System.Threading;
 using Xunit;
 
 public class FtpupTests
@@ -26,7 +27,10 @@ public class FtpupTests
 
             Directory.SetCurrentDirectory(Path.Combine(root, "FTP"));
             var domain = AppDomain.CreateDomain(name, null, AppDomain.CurrentDomain.SetupInformation);
-            domain.ExecuteAssembly(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ftpup.exe"));
+            // ftpup shows a modal MsgBox when the upload fails: that counts as a failure, not a wait.
+            var run = new Thread(() => domain.ExecuteAssembly(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ftpup.exe")));
+            run.Start();
+            Assert.True(run.Join(60000), "ftpup did not end");
             AppDomain.Unload(domain);
 
             Assert.False(File.Exists(Path.Combine(root, "初期設定.txt")));
