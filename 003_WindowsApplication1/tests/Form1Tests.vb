@@ -15,14 +15,6 @@ Public Class Form1Tests
         Return CStr(Field(f, "xlApp").ActiveSheet.cells(row, column).value)
     End Function
 
-    Shared Sub WaitFor(file As String, text As String)
-        For i = 1 To 100
-            If IO.File.Exists(file) AndAlso IO.File.ReadAllText(file).Contains(text) Then Return
-            Threading.Thread.Sleep(100)
-        Next
-        Assert.Fail(file & " has no " & text)
-    End Sub
-
     <Fact>
     Public Sub StartReadsTheSettingsAndOpensTheRoute()
         If Spawned(Me) Then Return
@@ -92,7 +84,7 @@ Public Class Form1Tests
         Using b As New Drawing.Bitmap("経路.bmp")
             Assert.Equal(f.WebBrowser1.Size, b.Size)
         End Using
-        Assert.NotNull(Answer(DialogResult.Cancel, Sub() f.印刷ToolStripMenuItem1.PerformClick()))
+        Assert.Single(Answer(DialogResult.Cancel, Sub() f.印刷ToolStripMenuItem1.PerformClick()))
     End Sub
 
     <Fact>
@@ -110,7 +102,7 @@ Public Class Form1Tests
         If Spawned(Me) Then Return
         Dim f = Opened()
         IO.File.Delete("stub.log")
-        Assert.NotNull(Answer(DialogResult.OK, Sub() f.書き出しToolStripMenuItem.PerformClick()))
+        Assert.Single(Answer(DialogResult.OK, Sub() f.書き出しToolStripMenuItem.PerformClick()))
         Dim kml = XDocument.Load("MyRoute.kml")
         Dim k As XNamespace = "http://earth.google.com/kml/2.0"
         Dim marks = kml.Descendants(k + "Placemark").ToList()

@@ -11,6 +11,10 @@ Module InProgram
         child = True
         IO.Directory.SetCurrentDirectory(Application.StartupPath)
         CallByName(Activator.CreateInstance(Type.GetType(args(0))), args(1), CallType.Method)
+        ' Mono's Windows Forms fails in the finalizer of a form left open, so none is.
+        For Each f In Application.OpenForms.Cast(Of Form).ToArray()
+            f.Dispose()
+        Next
     End Sub
 
     ' In the test host: runs the calling test in a new process and fails with what it printed.
@@ -24,21 +28,25 @@ Module InProgram
         Return True
     End Function
 
-    ' Raises a command as the map page would, through the WebBrowser's own Navigating event.
-    Sub Command(browser As WebBrowser, url As String)
-        GetType(WebBrowser).GetMethod("OnNavigating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(browser, {New WebBrowserNavigatingEventArgs(New Uri(url), "")})
+    ' Raises a control's event through its protected On<event> method, as Windows Forms does.
+    Sub Raise(control As Control, name As String, e As EventArgs)
+        control.GetType().GetMethod("On" & name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {e})
     End Sub
 
-    ' Runs action and answers the modal dialog that it opens with result; gives the dialog's text.
-    Function Answer(result As DialogResult, action As Action) As String
-        Dim seen As String = Nothing
+    ' Raises a command as the map page would, through the WebBrowser's own Navigating event.
+    Sub Command(browser As WebBrowser, url As String)
+        Raise(browser, "Navigating", New WebBrowserNavigatingEventArgs(New Uri(url), ""))
+    End Sub
+
+    ' Runs action and answers each modal dialog that it opens with result; gives their titles.
+    Function Answer(result As DialogResult, action As Action) As List(Of String)
+        Dim seen As New List(Of String)
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                For Each d As Form In Application.OpenForms
-                                   If d.Modal Then
-                                       seen = d.Text
+                                   If d.Modal AndAlso d.DialogResult = DialogResult.None Then
+                                       seen.Add(d.Text)
                                        d.DialogResult = result
-                                       t.Stop()
                                        Exit For
                                    End If
                                Next
@@ -48,6 +56,15 @@ Module InProgram
         t.Stop()
         Return seen
     End Function
+
+    ' Waits for what a program that the job started writes into file.
+    Sub WaitFor(file As String, text As String)
+        For i = 1 To 100
+            If IO.File.Exists(file) AndAlso IO.File.ReadAllText(file).Contains(text) Then Return
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Fail(file & " has no " & text)
+    End Sub
 
     Function Field(form As Object, name As String) As Object
         Return form.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
