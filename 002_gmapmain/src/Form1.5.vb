@@ -257,6 +257,11 @@ Partial Public Class Form1
         rijndael.Key = key
         rijndael.IV = iv
 
+        ' The file to encrypt is opened first, so a missing one leaves the encrypted file as it was.
+        '暗号化するファイルを開く
+        Dim inFile As New System.IO.FileStream(sourceFile, _
+            System.IO.FileMode.Open, System.IO.FileAccess.Read)
+
         '暗号化されたファイルを書き込む
         Dim outFile As New System.IO.FileStream(destFile, _
             System.IO.FileMode.Create, System.IO.FileAccess.Write)
@@ -269,10 +274,6 @@ Partial Public Class Form1
         Dim cs As New System.Security.Cryptography.CryptoStream( _
             outFile, encryptor, _
             System.Security.Cryptography.CryptoStreamMode.Write)
-
-        '暗号化するファイルを開く
-        Dim inFile As New System.IO.FileStream(sourceFile, _
-            System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
         '読み込んで暗号化する
         Dim data(1024 - 1) As Byte

@@ -31,6 +31,10 @@ Public Class Form1Tests
         Assert.Equal({"本社", "35.6812", "139.7671"}, {Field(f, "出発地点名"), Field(f, "出発緯度"), Field(f, "出発経度")})
         Assert.Equal(Application.StartupPath, Field(f, "mypath"))
         Assert.Equal(4, f.ListView1.Columns.Count)
+        IO.Directory.SetCurrentDirectory(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName)
+        IO.File.WriteAllText("初期設定.enc", "enc")
+        Assert.Throws(Of IO.FileNotFoundException)(Sub() f.angou())
+        Assert.Equal("enc", IO.File.ReadAllText("初期設定.enc"))
     End Sub
 
     <Fact>

@@ -427,10 +427,11 @@ password
         rijn.Key = key
         rijn.IV = iv
 
+        ' The file to encrypt is opened first, so a missing one leaves the encrypted file as it was.
+        Dim sourceStream As New System.IO.FileStream(sourceFile, IO.FileMode.Open, IO.FileAccess.Read)
         Dim enStream As New System.IO.FileStream(destFile, IO.FileMode.Create, IO.FileAccess.Write)
         Dim encryptor As System.Security.Cryptography.ICryptoTransform = rijn.CreateEncryptor()
         Dim cryptStream As New System.Security.Cryptography.CryptoStream(enStream, encryptor, System.Security.Cryptography.CryptoStreamMode.Write)
-        Dim sourceStream As New System.IO.FileStream(sourceFile, IO.FileMode.Open, IO.FileAccess.Read)
 
         Dim data(1024 - 1) As Byte
         Do

@@ -125,5 +125,9 @@ Public Class Form1Tests
         f.ReAngou()
         Assert.Equal("http://localhost/gmap/" & vbCrLf & "127.0.0.1", IO.File.ReadAllText("初期設定.txt"))
         Assert.ThrowsAny(Of Exception)(Sub() Form1.DecryptFile("初期設定.enc", "other.txt", "12345678"))
+        IO.File.Delete("初期設定.txt")
+        Dim enc = IO.File.ReadAllBytes("初期設定.enc")
+        Assert.Throws(Of IO.FileNotFoundException)(Sub() f.angou())
+        Assert.Equal(enc, IO.File.ReadAllBytes("初期設定.enc"))
     End Sub
 End Class
