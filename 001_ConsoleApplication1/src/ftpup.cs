@@ -68,14 +68,20 @@ namespace ConsoleApplication1
 
                 SendData("");
                 SendData("USER " + Convert.ToString(ET_file[2]));
-                SendData("PASS " + Convert.ToString(ET_file[3]));
-                string result_str;
+                string result_str = SendData("PASS " + Convert.ToString(ET_file[3]));
+                if (!result_str.StartsWith("230"))
+                {
+                    throw new Exception(result_str);
+                }
                 result_str = SendData("PWD");
                 get_dir = result_str.Split('"');
             }
             catch (Exception ex)
             {
                 Interaction.MsgBox(ex.Message, MsgBoxStyle.Exclamation);
+                //接続かログインができなければ、送らずに終わる
+                sc.Close();
+                return;
             }
             SendData("QUIT");
             sc.Shutdown(SocketShutdown.Both);
@@ -212,10 +218,11 @@ namespace ConsoleApplication1
             GenerateKeyFromPassword(password, rijndael.KeySize, ref key, rijndael.BlockSize, ref iv);
             rijndael.Key = key;
             rijndael.IV = iv;
+            //暗号化するファイルを先に開く: ないときは暗号化ファイルをそのまま残す
+            FileStream fileStreamReader = new FileStream(sourceFile, FileMode.Open, FileAccess.Read);
             FileStream fileStreamWriter = new FileStream(destFile, FileMode.Create, FileAccess.Write);
             ICryptoTransform cryptor = rijndael.CreateEncryptor();
             CryptoStream cryptStream = new CryptoStream(fileStreamWriter, cryptor, CryptoStreamMode.Write);
-            FileStream fileStreamReader = new FileStream(sourceFile, FileMode.Open, FileAccess.Read);
 
             byte[] buffer = new byte[1024];
             int readSize;
