@@ -119,7 +119,7 @@ Public Class Form2
         Dim ryouiki, adr2, iro As String
 
         iro = Module2.myXLs.Parent.worksheets("サークルポリゴン").cells(3, 2).value
-        adr2 = Module2.myXLs.Parent.worksheets("サークルポリゴン").cells(3, 3).value
+        adr2 = Module2.myXLs.Parent.worksheets("サークルポリゴン").cells(3, 6).value
 
         ' Rows are read from row 3 down, and loading stops at the first row whose column 2 is
         ' empty.

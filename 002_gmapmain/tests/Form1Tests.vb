@@ -192,6 +192,10 @@ Public Class Form1Tests
         f.領域再表示ToolStripMenuItem.PerformClick()
         Dim list = f.OwnedForms.OfType(Of Form2).Single().ListView1
         Assert.Equal({"駅前", "C", "3", "1", "#ff0000", "35.681236,139.767125"}, list.Items.Cast(Of ListViewItem).Single().SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+        Module2.myXLs.Parent.worksheets("サークルポリゴン").cells(3, 3).value = ""
+        f.領域再表示ToolStripMenuItem.PerformClick()
+        list = f.OwnedForms.OfType(Of Form2).Last().ListView1
+        Assert.Equal({"駅前", "C", "3", "1", "", "35.681236,139.767125"}, list.Items.Cast(Of ListViewItem).Single().SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
     End Sub
 
     <Fact>
