@@ -86,7 +86,8 @@ Partial Public Class Form1
         End If
 
         If a = "circle" Then
-            mydata = Split(e.Url.ToString, "*")
+            ' A local array, so the text boxes keep writing to the location that is shown.
+            Dim mydata() As String = Split(e.Url.ToString, "*")
             ''↓↓↓↓↓サークルポリゴン↓↓↓↓↓
             myrow = myXLs.Parent.workSheets("サークルポリゴン").cells(1, 1).value
 
@@ -110,7 +111,8 @@ Partial Public Class Form1
         End If
 
         If a = "polygo" Then
-            mydata = Split(e.Url.ToString, "*")
+            ' A local array, so the text boxes keep writing to the location that is shown.
+            Dim mydata() As String = Split(e.Url.ToString, "*")
             Dim myData2 As IDataObject
             Dim myRenkei As String
             Dim myCount As Integer
@@ -184,7 +186,8 @@ Partial Public Class Form1
                 Case Else
             End Select
 
-            mydata = Split(myRenkei, "*")
+            ' A local array, so the text boxes keep writing to the location that is shown.
+            Dim mydata() As String = Split(myRenkei, "*")
             myCount = UBound(mydata)
             ' Row numbers come from the clipboard and start at element 1; nothing is written
             ' unless the first entry is numeric.

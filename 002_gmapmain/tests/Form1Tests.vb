@@ -58,6 +58,12 @@ Public Class Form1Tests
             boxes(i).Text = "値" & i
         Next
         Assert.Equal({"値0", "値1", "値2", "値3", "値4", "値5", "値6", "値7"}, Row(4, 3, 4, 7, 8, 9, 10, 11, 12))
+        For Each area In {"*35.6*139.6*#0000FF*2500*C*0*circle", "*#008000*P*0*polygo", "*#0000FF*mycout"}
+            Clipboard.SetText("x*3*5*6*7")
+            Command(f.WebBrowser1, Page & area)
+            f.TextBox1.Text = area
+            Assert.Equal(area, Cell(4, 3))
+        Next
     End Sub
 
     <Fact>
