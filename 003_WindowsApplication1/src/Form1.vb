@@ -107,9 +107,10 @@ System.Text.Encoding.GetEncoding("utf-8"))
 
             Case "distan"
 
-                mydata = Split(e.Url.ToString, "*")
-                Me.xlApp.ActiveSheet.cells(CDbl(mydata(3)) + 3, 15).value = mydata(1)
-                Me.xlApp.ActiveSheet.cells(CDbl(mydata(3)) + 3, 16).value = mydata(2)
+                ' A local array, so the text boxes keep writing to the stop that is shown.
+                Dim distance() As String = Split(e.Url.ToString, "*")
+                Me.xlApp.ActiveSheet.cells(CDbl(distance(3)) + 3, 15).value = distance(1)
+                Me.xlApp.ActiveSheet.cells(CDbl(distance(3)) + 3, 16).value = distance(2)
 
                 e.Cancel = True
 

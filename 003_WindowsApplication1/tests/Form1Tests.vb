@@ -71,8 +71,11 @@ Public Class Form1Tests
     Public Sub DistanWritesDistanceAndTimeAtTheStopIndexPlusThree()
         If Spawned(Me) Then Return
         Dim f = Opened()
+        Command(f.WebBrowser1, Page & "*35.69*139.75*102*4*ADRESS")
         Command(f.WebBrowser1, Page & "*12.5*30*1*distan")
         Assert.Equal({"12.5", "30"}, {Cell(f, 4, 15), Cell(f, 4, 16)})
+        f.TextBox1.Text = "名称"
+        Assert.Equal("名称", Cell(f, 4, 3))
     End Sub
 
     <Fact>
