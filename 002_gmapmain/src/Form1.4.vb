@@ -130,6 +130,7 @@ Partial Public Class Form1
             myRng = rng(1, 6)
             myRng.Value = 出発経度
             MRComObject(myRng)
+            MRComObject(rng)
         ElseIf buf = DialogResult.No Then
             ' On No everything opened so far is released and Excel quits, so no hidden process
             ' stays.

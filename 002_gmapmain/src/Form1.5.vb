@@ -132,6 +132,7 @@ Partial Public Class Form1
 
         'スクリーンのキャプチャー
         g.CopyFromScreen(r.X, r.Y, 0, 0, r.Size, CopyPixelOperation.SourceCopy)
+        g.Dispose()
 
         ' The new number is the .bmp count in mypath plus one. With two files there, it saves
         ' 画像3.bmp. The saved name is relative and goes to the current directory.
@@ -142,6 +143,8 @@ Partial Public Class Form1
 
         'Imageオブジェクトのリソースを解放する
         bmp.Dispose()
+        dlg.Dispose()
+        pd.Dispose()
 
     End Sub
     '描画
@@ -173,10 +176,13 @@ Partial Public Class Form1
 
         'スクリーンのキャプチャー
         g.CopyFromScreen(r.X, r.Y, 0, 0, r.Size, CopyPixelOperation.SourceCopy)
+        g.Dispose()
 
         ' The preview renders from the bmp field captured just above, so a later capture replaces
         ' what is printed.
         dlg.ShowDialog()
+        dlg.Dispose()
+        bmp.Dispose()
 
     End Sub
 

@@ -198,9 +198,12 @@ System.Text.Encoding.GetEncoding("utf-8"))
         ' 画面をコピーする
         g.CopyFromScreen(rect.X, rect.Y, _
                          0, 0, rect.Size, CopyPixelOperation.SourceCopy)
+        g.Dispose()
         ' 保存
         bmp.Save("経路.bmp")
         bmp.Dispose()
+        ppd.Dispose()
+        pd.Dispose()
 
 
     End Sub
@@ -243,8 +246,11 @@ System.Text.Encoding.GetEncoding("utf-8"))
         ' 画面をコピーする
         g.CopyFromScreen(rect.X, rect.Y, _
                          0, 0, rect.Size, CopyPixelOperation.SourceCopy)
+        g.Dispose()
 
         ppd.ShowDialog()
+        ppd.Dispose()
+        bmp.Dispose()
 
     End Sub
 
