@@ -15,31 +15,30 @@ namespace ConsoleApplication1
             SocketType.Stream,
             ProtocolType.Tcp);
 
-        private static object password = "<encryption-password>";
+        private static string password = "<encryption-password>";
 
         [STAThread]
         public static void Main()
         {
-            ArrayList ET_file = new ArrayList();
-            ArrayList W1_bookP_ey = new ArrayList();
+            ArrayList settings = new ArrayList();
+            ArrayList booknameP = new ArrayList();
             string[] get_dir = null;
-            string W1_booknamep_ey = "";
+            string booknamePLine = "";
 
             //—=–= booknameP.txtを読み込む —=–=
-            W1_bookP_ey = new ArrayList();
 
             using (StreamReader my_streamreader = new StreamReader("../Excel/booknameP.txt", Encoding.GetEncoding("shift-jis")))
             {
-                W1_booknamep_ey = my_streamreader.ReadLine();
+                booknamePLine = my_streamreader.ReadLine();
 
-                while (W1_booknamep_ey != null)
+                while (booknamePLine != null)
                 {
-                    W1_bookP_ey.Add(W1_booknamep_ey);
-                    W1_booknamep_ey = my_streamreader.ReadLine();
+                    booknameP.Add(booknamePLine);
+                    booknamePLine = my_streamreader.ReadLine();
                 }
             }
 
-            W1_bookP_ey[1] = Convert.ToString(W1_bookP_ey[1]).Replace("\"", "");
+            booknameP[1] = Convert.ToString(booknameP[1]).Replace("\"", "");
             ReAngou();
 
             //—=–= 初期設定.txtを読み込む=–= —=–=
@@ -49,26 +48,26 @@ namespace ConsoleApplication1
                 r = objReader.ReadLine();
                 while (r != null)
                 {
-                    ET_file.Add(r);
+                    settings.Add(r);
                     r = objReader.ReadLine();
                 }
             }
 
             File.Delete("..\\初期設定.txt");
-            for (int i = 0; i <= ET_file.Count - 1; i++)
+            for (int i = 0; i <= settings.Count - 1; i++)
             {
-                Console.WriteLine(i == 3 ? (object)"********" : ET_file[i]);
+                Console.WriteLine(i == 3 ? (object)"********" : settings[i]);
             }
 
             try
             {
-                IPAddress[] ipAry = Dns.GetHostEntry(Convert.ToString(ET_file[1])).AddressList;
+                IPAddress[] ipAry = Dns.GetHostEntry(Convert.ToString(settings[1])).AddressList;
                 IPEndPoint ep = new IPEndPoint(ipAry[0], 21);
                 sc.Connect(ep);
 
                 SendData("");
-                SendData("USER " + Convert.ToString(ET_file[2]));
-                string result_str = SendData("PASS " + Convert.ToString(ET_file[3]));
+                SendData("USER " + Convert.ToString(settings[2]));
+                string result_str = SendData("PASS " + Convert.ToString(settings[3]));
                 if (!result_str.StartsWith("230"))
                 {
                     throw new Exception(result_str);
@@ -89,8 +88,8 @@ namespace ConsoleApplication1
 
             //—=–= お手盛りFTP が始まるでよ。=–= —=–=
 
-            string filePath = "..\\xml\\" + Convert.ToString(W1_bookP_ey[1]);
-            Uri uri = new Uri("ftp://" + Convert.ToString(ET_file[1]) + "/" + get_dir[1] + Convert.ToString(ET_file[4]) + "/xml/" + Convert.ToString(W1_bookP_ey[1]));
+            string filePath = "..\\xml\\" + Convert.ToString(booknameP[1]);
+            Uri uri = new Uri("ftp://" + Convert.ToString(settings[1]) + "/" + get_dir[1] + Convert.ToString(settings[4]) + "/xml/" + Convert.ToString(booknameP[1]));
 
             try
             {
@@ -98,7 +97,7 @@ namespace ConsoleApplication1
                 FtpWebRequest ftpReq =
                     (FtpWebRequest)WebRequest.Create(uri);
                 //ログインユーザー名、パスワードを指定
-                ftpReq.Credentials = new NetworkCredential(Convert.ToString(ET_file[2]), Convert.ToString(ET_file[3]));
+                ftpReq.Credentials = new NetworkCredential(Convert.ToString(settings[2]), Convert.ToString(settings[3]));
                 //MethodにSTORを設定
                 ftpReq.Method = WebRequestMethods.Ftp.UploadFile;
                 //バックグラウンドで制御用のポートを開いたままにする
@@ -178,13 +177,13 @@ namespace ConsoleApplication1
         //設定ファイルを復号化する
         public static void ReAngou()
         {
-            DecryptFile("..\\初期設定.enc", "..\\初期設定.txt", Convert.ToString(password));
+            DecryptFile("..\\初期設定.enc", "..\\初期設定.txt", password);
         }
 
         //設定ファイルを暗号化する
         public static void angou()
         {
-            EncryptFile("..\\初期設定.txt", "..\\初期設定.enc", Convert.ToString(password));
+            EncryptFile("..\\初期設定.txt", "..\\初期設定.enc", password);
             File.Delete("..\\初期設定.txt");
         }
 
