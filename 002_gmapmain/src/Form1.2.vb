@@ -8,15 +8,15 @@ Partial Public Class Form1
     Private Sub WebBrowser1_Navigating1(sender As Object, e As System.Windows.Forms.WebBrowserNavigatingEventArgs) Handles WebBrowser1.Navigating
 
         Dim utf As New System.Text.UTF8Encoding()
-        Dim a As String
-        Dim URL As String
+        Dim command As String
+        Dim id As String
 
         ' Only the last six characters are compared, and case matters, so "circle" and "ADRESS"
         ' must match the page exactly.
-        a = Microsoft.VisualBasic.Right(e.Url.ToString(), 6)
+        command = Microsoft.VisualBasic.Right(e.Url.ToString(), 6)
 
         '緯度経度をクリック→エクセルへセット→住所を表示
-        If a = "ADRESS" Then
+        If command = "ADRESS" Then
             '選択した座標を書き込み
             mydata = Split(e.Url.ToString, "*")
             Label1.Text = mydata(3)
@@ -37,13 +37,13 @@ Partial Public Class Form1
         End If
 
         '座標をクリック→座標をダブルクリック→住所を表示
-        If a = "REGEOC" Then
+        If command = "REGEOC" Then
             mydata = Split(e.Url.ToString, "*")
-            URL = myXLs.Parent.ActiveSheet.cells(mydata(4), 2).value
+            id = myXLs.Parent.ActiveSheet.cells(mydata(4), 2).value
             Label2.Text = mydata(5) & "," & mydata(6)
 
             ' An empty column 2 is filled with 0 before the coordinates are stored.
-            If URL = "" Then
+            If id = "" Then
                 myXLs.Parent.ActiveSheet.cells(mydata(4), 2).value = 0
                 Label1.Text = myXLs.Parent.ActiveSheet.cells(mydata(4), 2).value
             End If
@@ -59,7 +59,7 @@ Partial Public Class Form1
         End If
 
         '日本住所をクリック→住所をダブルクリック→住所を表示
-        If a = "zyukai" Then
+        If command = "zyukai" Then
             mydata = Split(e.Url.ToString, "*")
             ''↓↓↓↓↓日本住所相互表示↓↓↓↓↓
             Dim mylist(3) As String
@@ -77,7 +77,7 @@ Partial Public Class Form1
         End If
 
         '日本住所をクリック→座標系をダブルクリック→住所を表示
-        If a = "LATLNG" Then
+        If command = "LATLNG" Then
             mydata = Split(e.Url.ToString, "*")
             myXLs.Parent.ActiveSheet.cells(mydata(4), 5).value = mydata(1)
             myXLs.Parent.ActiveSheet.cells(mydata(4), 6).value = mydata(2)
@@ -85,7 +85,7 @@ Partial Public Class Form1
 
         End If
 
-        If a = "circle" Then
+        If command = "circle" Then
             ' A local array, so the text boxes keep writing to the location that is shown.
             Dim mydata() As String = Split(e.Url.ToString, "*")
             ''↓↓↓↓↓サークルポリゴン↓↓↓↓↓
@@ -110,7 +110,7 @@ Partial Public Class Form1
 
         End If
 
-        If a = "polygo" Then
+        If command = "polygo" Then
             ' A local array, so the text boxes keep writing to the location that is shown.
             Dim mydata() As String = Split(e.Url.ToString, "*")
             Dim myData2 As IDataObject
@@ -149,7 +149,7 @@ Partial Public Class Form1
             e.Cancel = True
         End If
 
-        If a = "marker" Then
+        If command = "marker" Then
             mydata = Split(e.Url.ToString, "*")
             myrow = myXLs.Parent.workSheets("サークルポリゴン").cells(1, 1).value
 
@@ -165,10 +165,10 @@ Partial Public Class Form1
             e.Cancel = True
         End If
 
-        If a = "mycout" Then
+        If command = "mycout" Then
             Dim myData2 As IDataObject
             Dim myRenkei As String
-            Dim keisen As Integer
+            Dim colorIndex As Integer
             Dim myCount As Double
             Dim loop_no As Double
 
@@ -178,11 +178,11 @@ Partial Public Class Form1
             mycolor = Split(e.Url.ToString, "*")
             ' String match is exact, so only these five spellings map to an Excel ColorIndex.
             Select Case mycolor(1)
-                Case "#ff0000" : keisen = 3
-                Case "#0000FF" : keisen = 5
-                Case "#008000" : keisen = 10
-                Case "#A0522D" : keisen = 9
-                Case "#FFD700" : keisen = 6
+                Case "#ff0000" : colorIndex = 3
+                Case "#0000FF" : colorIndex = 5
+                Case "#008000" : colorIndex = 10
+                Case "#A0522D" : colorIndex = 9
+                Case "#FFD700" : colorIndex = 6
                 Case Else
             End Select
 
@@ -193,7 +193,7 @@ Partial Public Class Form1
             ' unless the first entry is numeric.
             If myCount > 0 AndAlso IsNumeric(mydata(1)) Then
                 For loop_no = 1 To myCount
-                    Select Case keisen
+                    Select Case colorIndex
                         Case 3
                             myXLs.Parent.ActiveSheet.cells(mydata(loop_no), 19).value = "○"
                         Case 5
@@ -206,9 +206,9 @@ Partial Public Class Form1
                             myXLs.Parent.ActiveSheet.cells(mydata(loop_no), 19).value = "▽"
                         Case Else
                     End Select
-                    ' The symbol and its font colour both use the same keisen value, so each
+                    ' The symbol and its font colour both use the same colorIndex value, so each
                     ' colour keeps its own shape.
-                    myXLs.Parent.ActiveSheet.cells(mydata(loop_no), 19).font.ColorIndex = keisen
+                    myXLs.Parent.ActiveSheet.cells(mydata(loop_no), 19).font.ColorIndex = colorIndex
 
                 Next
             End If
@@ -217,7 +217,7 @@ Partial Public Class Form1
             e.Cancel = True
         End If
 
-        If a = "MYPASS" Then
+        If command = "MYPASS" Then
             ' Answers the page by writing mypass into its "mypass" element.
             WebBrowser1.Document.GetElementById("mypass").InnerText = mypass
             e.Cancel = True

@@ -57,9 +57,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub listviewdatacount()
-        Dim listviewint As Integer
-        listviewint = ListView1.Items.Count
-        Label13.Text = listviewint & "件"
+        Label13.Text = ListView1.Items.Count & "件"
     End Sub
 
     Private Sub ComboBox1_Click(sender As Object, e As EventArgs) Handles ComboBox1.Click

@@ -8,17 +8,17 @@ Partial Public Class Form1
         If ListView1.Items.Count() = 0 Then
             Exit Sub
         End If
-        Dim myDeskPath As String
+        Dim myStartupPath As String
         Dim i As Integer
-        Dim s As String
+        Dim savePath As String
         Dim saveName As String
 
-        myDeskPath = Application.StartupPath
+        myStartupPath = Application.StartupPath
 
         Dim dataNum As Integer
         dataNum = ListView1.Items.Count
         ' Button2 makes No the default, and the answer is only acted on after Excel has opened.
-        Dim buf As DialogResult = MessageBox.Show("この順番で確定しますか？", _
+        Dim answer As DialogResult = MessageBox.Show("この順番で確定しますか？", _
                                                         "巡回順番確定", _
                                                         MessageBoxButtons.YesNo, _
                                                         MessageBoxIcon.Warning, _
@@ -35,7 +35,7 @@ Partial Public Class Form1
 
         '使用するエクセルファイルを開く
         myXLsBks = myXLsApp.Workbooks
-        xlsxFullPath = myDeskPath & "\Excel\Google緯度経度計画済.xlsm"
+        xlsxFullPath = myStartupPath & "\Excel\Google緯度経度計画済.xlsm"
         myXLsBk = myXLsBks.Open(xlsxFullPath)
 
         'エクセルシートの定義
@@ -46,7 +46,7 @@ Partial Public Class Form1
         '***Excel関係の定義***
 
         '「はい」が選択された時
-        If buf = DialogResult.Yes Then
+        If answer = DialogResult.Yes Then
             Dim rng As Excel.Range
             Dim lvi As ListViewItem
             rng = myXLsSt.Cells
@@ -131,7 +131,7 @@ Partial Public Class Form1
             myRng.Value = 出発経度
             MRComObject(myRng)
             MRComObject(rng)
-        ElseIf buf = DialogResult.No Then
+        ElseIf answer = DialogResult.No Then
             ' On No everything opened so far is released and Excel quits, so no hidden process
             ' stays.
             MRComObject(myXLsSt)
@@ -153,12 +153,12 @@ Partial Public Class Form1
             saveName = "GmapRoute"
         End If
         ' For 5 stops on route "North 1" the name ends in _5_0_North1.xlsm.
-        s = myDeskPath & _
+        savePath = myStartupPath & _
                     "\Plan\" & _
                     Me.DateTimePicker1.Text & "_" & _
                     dataNum & "_0_" & _
                     saveName & ".xlsm"
-        myXLsSt.SaveAs(s)
+        myXLsSt.SaveAs(savePath)
         myXLsApp.DisplayAlerts = True
         'エクセルファイルオブジェクトのリリース
         MRComObject(myXLsSt)

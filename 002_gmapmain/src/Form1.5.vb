@@ -91,15 +91,15 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub 印刷ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 終了ToolStripMenuItem.Click
+    Private Sub 終了ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 終了ToolStripMenuItem.Click
         WebBrowser1.Refresh()
         myXLs = Nothing
         ' After this ChDir, every relative path in the program resolves under the FTP folder.
         ChDir(Application.StartupPath & "\FTP")
-        Dim TA As Long
+        Dim myID As Long
         ' Shell returns a process ID, and 0 means the program did not start.
-        TA = Shell(Application.StartupPath & "\FTP\Ftp_del.exe", vbMinimizedFocus)
-        If TA = 0 Then
+        myID = Shell(Application.StartupPath & "\FTP\Ftp_del.exe", vbMinimizedFocus)
+        If myID = 0 Then
             MsgBox("起動に失敗しました")
         End If
 
@@ -153,7 +153,7 @@ Partial Public Class Form1
         ' a capture.
         e.Graphics.DrawImage(bmp, New Point(0, 0))
     End Sub
-    Private Sub 印刷ToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 印刷ToolStripMenuItem.Click
+    Private Sub 印刷ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 印刷ToolStripMenuItem.Click
 
         Dim pd As New System.Drawing.Printing.PrintDocument
         AddHandler pd.PrintPage, AddressOf pd_PrintPage

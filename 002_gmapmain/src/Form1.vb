@@ -61,7 +61,7 @@ Partial Public Class Form1
         Me.TextBox7 = New System.Windows.Forms.TextBox()
         Me.TextBox8 = New System.Windows.Forms.TextBox()
         Me.ファイル = New System.Windows.Forms.MenuStrip()
-        Me.終了 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ファイル関連 = New System.Windows.Forms.ToolStripMenuItem()
         Me.画像ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.印刷ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.終了ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -318,18 +318,18 @@ Partial Public Class Form1
         '
         'ファイル
         '
-        Me.ファイル.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.終了, Me.巡回ToolStripMenuItem, Me.領域表示ToolStripMenuItem})
+        Me.ファイル.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ファイル関連, Me.巡回ToolStripMenuItem, Me.領域表示ToolStripMenuItem})
         Me.ファイル.Location = New System.Drawing.Point(0, 0)
         Me.ファイル.Name = "ファイル"
         Me.ファイル.Size = New System.Drawing.Size(1137, 26)
         Me.ファイル.TabIndex = 23
         Me.ファイル.Text = "MenuStrip1"
         '
-        '終了
+        'ファイル関連
         '
-        Me.終了.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.画像ToolStripMenuItem, Me.印刷ToolStripMenuItem, Me.終了ToolStripMenuItem})
-        Me.終了.Name = "終了"
-        Me.終了.Text = "ファイル"
+        Me.ファイル関連.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.画像ToolStripMenuItem, Me.印刷ToolStripMenuItem, Me.終了ToolStripMenuItem})
+        Me.ファイル関連.Name = "ファイル関連"
+        Me.ファイル関連.Text = "ファイル"
         '
         '画像ToolStripMenuItem
         '
@@ -431,7 +431,7 @@ Partial Public Class Form1
     Friend WithEvents Label16 As System.Windows.Forms.Label
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents ファイル As System.Windows.Forms.MenuStrip
-    Friend WithEvents 終了 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ファイル関連 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 画像ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox

@@ -13,10 +13,10 @@ Public Class Form2
         AddListView()
     End Sub
 
-    Private columnID As System.Windows.Forms.ColumnHeader
+    Private columnRyouiki As System.Windows.Forms.ColumnHeader
     Private columnhankei As System.Windows.Forms.ColumnHeader
-    Private columnIDO As System.Windows.Forms.ColumnHeader
-    Private columnKeido As System.Windows.Forms.ColumnHeader
+    Private columnIro As System.Windows.Forms.ColumnHeader
+    Private columnZahyou As System.Windows.Forms.ColumnHeader
     Private columnGyou As System.Windows.Forms.ColumnHeader
     Private columnCorP As System.Windows.Forms.ColumnHeader
 
@@ -35,40 +35,40 @@ Public Class Form2
         '***********************************************************************
         '*ColumnHeaderのインスタンス.
         '***********************************************************************
-        Me.columnID = New System.Windows.Forms.ColumnHeader()
+        Me.columnRyouiki = New System.Windows.Forms.ColumnHeader()
         Me.columnCorP = New System.Windows.Forms.ColumnHeader()
         Me.columnGyou = New System.Windows.Forms.ColumnHeader()
         Me.columnhankei = New System.Windows.Forms.ColumnHeader()
-        Me.columnIDO = New System.Windows.Forms.ColumnHeader()
-        Me.columnKeido = New System.Windows.Forms.ColumnHeader()
+        Me.columnIro = New System.Windows.Forms.ColumnHeader()
+        Me.columnZahyou = New System.Windows.Forms.ColumnHeader()
 
         '***********************************************************************
         '*見出しテキストと幅の設定をします.
         '***********************************************************************
-        Me.columnID.Text = "領域名"
-        Me.columnID.Width = 100
+        Me.columnRyouiki.Text = "領域名"
+        Me.columnRyouiki.Width = 100
         Me.columnCorP.Text = "C:P"
         Me.columnCorP.Width = 30
         Me.columnGyou.Text = "行"
         Me.columnGyou.Width = 30
-        Me.columnIDO.Text = "領域色"
-        Me.columnIDO.Width = 60
+        Me.columnIro.Text = "領域色"
+        Me.columnIro.Width = 60
         Me.columnhankei.Text = "半径"
         Me.columnhankei.Width = 50
-        Me.columnKeido.Text = "領域座標"
+        Me.columnZahyou.Text = "領域座標"
         ' This column is wide so long joined coordinate strings stay visible.
-        Me.columnKeido.Width = 2000
+        Me.columnZahyou.Width = 2000
 
         '***********************************************************************
         '*ListViewに表示列を追加.
         '***********************************************************************
         Dim columnHeaderAry() As System.Windows.Forms.ColumnHeader = _
-            New System.Windows.Forms.ColumnHeader() {Me.columnID, _
+            New System.Windows.Forms.ColumnHeader() {Me.columnRyouiki, _
                                                      Me.columnCorP, _
                                                      Me.columnGyou, _
                                                      Me.columnhankei, _
-                                                     Me.columnIDO, _
-                                                     Me.columnKeido}
+                                                     Me.columnIro, _
+                                                     Me.columnZahyou}
         ' The column order must match the sub-item order in AddListView and the indexes read in
         ' ListView1_DoubleClick.
         Me.ListView1.Columns.AddRange(columnHeaderAry)
@@ -83,7 +83,7 @@ Public Class Form2
             Exit Sub
         End If
 
-        Dim meibo As String
+        Dim ryouikiData As String
         Dim i As Integer
         Dim LVertemp As ListViewItem
 
@@ -92,7 +92,7 @@ Public Class Form2
         ' The name column is left out; sub-items 1 to 5 are joined with "*" as
         ' type*row*radius*colour*coordinates, so row 5 with radius 100 gives "C*5*100*" followed
         ' by colour and coordinates.
-        meibo = LVertemp.SubItems(1).Text & "*" & LVertemp.SubItems(2).Text & "*" & LVertemp.SubItems(3).Text & "*" & LVertemp.SubItems(4).Text & "*" & LVertemp.SubItems(5).Text
+        ryouikiData = LVertemp.SubItems(1).Text & "*" & LVertemp.SubItems(2).Text & "*" & LVertemp.SubItems(3).Text & "*" & LVertemp.SubItems(4).Text & "*" & LVertemp.SubItems(5).Text
 
         ' The item's text has already been captured, so removing it here is safe, and each area
         ' can be redrawn only once while this window is open.
@@ -100,7 +100,7 @@ Public Class Form2
 
         ' Owner must be a Form1. The address field is filled before btnSaihyouzi is clicked, so
         ' the page receives this area's text.
-        DirectCast(Owner, Form1).WebBrowser1.Document.GetElementById("address").InnerText = meibo
+        DirectCast(Owner, Form1).WebBrowser1.Document.GetElementById("address").InnerText = ryouikiData
         DirectCast(Owner, Form1).WebBrowser1.Document.All.GetElementsByName("btnSaihyouzi")(0).InvokeMember("click")
 
         Exit Sub
@@ -110,7 +110,7 @@ Public Class Form2
     '*ListViewにデータを追加するメソッドです.
     '***************************************************************************
     Private Sub AddListView()
-        Dim gyou As String
+        Dim corP As String
         Dim p As Integer = 0
         Dim adrp As Integer = 0
         Dim hankei As Integer
@@ -126,7 +126,7 @@ Public Class Form2
         Do While iro <> ""
 
             ryouiki = Module2.myXLs.Parent.worksheets("サークルポリゴン").cells(3 + p, 1).value
-            gyou = Module2.myXLs.Parent.worksheets("サークルポリゴン").cells(3 + p, 2).value
+            corP = Module2.myXLs.Parent.worksheets("サークルポリゴン").cells(3 + p, 2).value
             iro = Module2.myXLs.Parent.worksheets("サークルポリゴン").cells(3 + p, 3).value
             hankei = Module2.myXLs.Parent.worksheets("サークルポリゴン").cells(3 + p, 4).value
             ' This sheet row number is shown in the 行 column and is sent back when the area is
@@ -152,7 +152,7 @@ Public Class Form2
             adrp = 0
 
             Me.ListView1.Items.Add(New ListViewItem(New String() {ryouiki, _
-                                                                  gyou, _
+                                                                  corP, _
                                                                   CStr(gyouNo), _
                                                                   CStr(hankei), _
                                                                   iro, _
