@@ -2,7 +2,7 @@ Imports System.Drawing.Imaging.ImageFormat
 
 Public Class Form1
 
-    Dim xlApp As Object
+    Dim xlBook As Object
     Dim al As New ArrayList
 
     Dim Coutdata As Integer
@@ -57,23 +57,19 @@ System.Text.Encoding.GetEncoding("utf-8"))
 
         mypass = CStr(al2(1))
 
-        Dim s1 As String = Application.StartupPath
-        Dim s0 As String = al(0)
-
-        mypass = CStr(al2(1))
-        WebBrowser1.Navigate(s0 & al(9))
+        WebBrowser1.Navigate(al(0) & al(9))
 
         al2(0) = al2(0).Replace(ControlChars.Quote, "")
-        Dim myFP As String = s1 & "\Planed\" & al2(0)
+        Dim myFP As String = Application.StartupPath & "\Planed\" & al2(0)
 
         '指定したエクセルファイルを開く
 
-        xlApp = GetObject(myFP)
+        xlBook = GetObject(myFP)
 
-        xlApp.application.Visible = True
-        xlApp.Parent.Windows(1).Visible = True
+        xlBook.application.Visible = True
+        xlBook.Parent.Windows(1).Visible = True
 
-        Coutdata = Me.xlApp.Parent.ActiveSheet.cells(1, 1).value
+        Coutdata = Me.xlBook.Parent.ActiveSheet.cells(1, 1).value
 
     End Sub
 
@@ -85,32 +81,32 @@ System.Text.Encoding.GetEncoding("utf-8"))
                 mydata = Split(e.Url.ToString, "*")
                 Label2.Text = Microsoft.VisualBasic.Left(mydata(1), 8) + "," + Microsoft.VisualBasic.Left(mydata(2), 9)
                 Label1.Text = mydata(3)
-                TextBox1.Text = xlApp.ActiveSheet.cells(mydata(4), 3).value '連番
-                TextBox2.Text = xlApp.ActiveSheet.cells(mydata(4), 4).value '住所
-                TextBox3.Text = xlApp.ActiveSheet.cells(mydata(4), 7).value '名称
-                TextBox4.Text = xlApp.ActiveSheet.cells(mydata(4), 8).value '情報1
-                TextBox5.Text = xlApp.ActiveSheet.cells(mydata(4), 9).value '情報2
-                TextBox6.Text = xlApp.ActiveSheet.cells(mydata(4), 10).value '備考
+                TextBox1.Text = xlBook.ActiveSheet.cells(mydata(4), 3).value '連番
+                TextBox2.Text = xlBook.ActiveSheet.cells(mydata(4), 4).value '住所
+                TextBox3.Text = xlBook.ActiveSheet.cells(mydata(4), 7).value '名称
+                TextBox4.Text = xlBook.ActiveSheet.cells(mydata(4), 8).value '情報1
+                TextBox5.Text = xlBook.ActiveSheet.cells(mydata(4), 9).value '情報2
+                TextBox6.Text = xlBook.ActiveSheet.cells(mydata(4), 10).value '備考
 
-                DateTimePicker1.Text = xlApp.ActiveSheet.cells(mydata(4), 11).value '月
+                DateTimePicker1.Text = xlBook.ActiveSheet.cells(mydata(4), 11).value '月
                 e.Cancel = True
 
             Case "zyukai"
 
                 mydata = Split(e.Url.ToString, "*")
                 If Label1.Text = 0 Then
-                    Me.xlApp.Parent.ActiveSheet.cells(mydata(4), 2).value = 0
+                    Me.xlBook.Parent.ActiveSheet.cells(mydata(4), 2).value = 0
                 End If
-                Me.xlApp.ActiveSheet.cells(mydata(4), 5).value = mydata(1)
-                Me.xlApp.ActiveSheet.cells(mydata(4), 6).value = mydata(2)
+                Me.xlBook.ActiveSheet.cells(mydata(4), 5).value = mydata(1)
+                Me.xlBook.ActiveSheet.cells(mydata(4), 6).value = mydata(2)
                 e.Cancel = True
 
             Case "distan"
 
                 ' A local array, so the text boxes keep writing to the stop that is shown.
                 Dim distance() As String = Split(e.Url.ToString, "*")
-                Me.xlApp.ActiveSheet.cells(CDbl(distance(3)) + 3, 15).value = distance(1)
-                Me.xlApp.ActiveSheet.cells(CDbl(distance(3)) + 3, 16).value = distance(2)
+                Me.xlBook.ActiveSheet.cells(CDbl(distance(3)) + 3, 15).value = distance(1)
+                Me.xlBook.ActiveSheet.cells(CDbl(distance(3)) + 3, 16).value = distance(2)
 
                 e.Cancel = True
 
@@ -123,39 +119,39 @@ System.Text.Encoding.GetEncoding("utf-8"))
 
     Private Sub TextBox1_TextChanged(sender As Object, e As System.EventArgs) Handles TextBox1.TextChanged
         If IsArray(mydata) Then
-            Me.xlApp.Parent.ActiveSheet.cells(mydata(4), 3).value = TextBox1.Text
+            Me.xlBook.Parent.ActiveSheet.cells(mydata(4), 3).value = TextBox1.Text
         End If
     End Sub
 
     Private Sub TextBox2_TextChanged(sender As Object, e As System.EventArgs) Handles TextBox2.TextChanged
         If IsArray(mydata) Then
 
-            Me.xlApp.Parent.ActiveSheet.cells(mydata(4), 4).value = TextBox2.Text
+            Me.xlBook.Parent.ActiveSheet.cells(mydata(4), 4).value = TextBox2.Text
         End If
     End Sub
 
     Private Sub TextBox3_TextChanged(sender As Object, e As System.EventArgs) Handles TextBox3.TextChanged
         If IsArray(mydata) Then
 
-            Me.xlApp.Parent.ActiveSheet.cells(mydata(4), 7).value = TextBox3.Text
+            Me.xlBook.Parent.ActiveSheet.cells(mydata(4), 7).value = TextBox3.Text
         End If
     End Sub
 
     Private Sub TextBox4_TextChanged(sender As Object, e As System.EventArgs) Handles TextBox4.TextChanged
         If IsArray(mydata) Then
-            Me.xlApp.Parent.ActiveSheet.cells(mydata(4), 8).value = TextBox4.Text
+            Me.xlBook.Parent.ActiveSheet.cells(mydata(4), 8).value = TextBox4.Text
         End If
     End Sub
 
     Private Sub TextBox5_TextChanged(sender As Object, e As System.EventArgs) Handles TextBox5.TextChanged
         If IsArray(mydata) Then
-            Me.xlApp.Parent.ActiveSheet.cells(mydata(4), 9).value = TextBox5.Text
+            Me.xlBook.Parent.ActiveSheet.cells(mydata(4), 9).value = TextBox5.Text
         End If
     End Sub
 
     Private Sub TextBox6_TextChanged(sender As Object, e As System.EventArgs) Handles TextBox6.TextChanged
         If IsArray(mydata) Then
-            Me.xlApp.Parent.ActiveSheet.cells(mydata(4), 10).value = TextBox6.Text
+            Me.xlBook.Parent.ActiveSheet.cells(mydata(4), 10).value = TextBox6.Text
         End If
     End Sub
 
@@ -163,7 +159,7 @@ System.Text.Encoding.GetEncoding("utf-8"))
 
         If IsArray(mydata) Then
 
-            Me.xlApp.Parent.ActiveSheet.cells(mydata(4), 11).value = DateTimePicker1.Text
+            Me.xlBook.Parent.ActiveSheet.cells(mydata(4), 11).value = DateTimePicker1.Text
         End If
     End Sub
 
@@ -215,7 +211,7 @@ System.Text.Encoding.GetEncoding("utf-8"))
         g.DrawImage(bmp, New Point(0, 0))
     End Sub
 
-    Private Sub 終了ToolStripMenuItem1_Click(sender As Object, e As System.EventArgs) Handles 印刷ToolStripMenuItem1.Click
+    Private Sub 印刷ToolStripMenuItem1_Click(sender As Object, e As System.EventArgs) Handles 印刷ToolStripMenuItem1.Click
 
         ' PrintDocument オブジェクトの作成
         Dim pd As New Printing.PrintDocument()
@@ -292,7 +288,7 @@ System.Xml.XmlNodeType.Element,
 XML_NAMESPACE
 )
         '改行を出力
-        KMLElement.AppendChild(xmlDoc.CreateTextNode(Chr(13) & Chr(10)))
+        KMLElement.AppendChild(xmlDoc.CreateTextNode(ControlChars.CrLf))
 
         'Folder要素
         Dim FolderElement As System.Xml.XmlElement
@@ -302,13 +298,13 @@ System.Xml.XmlNodeType.Element,
 XML_NAMESPACE
 )
         '改行を出力
-        FolderElement.AppendChild(xmlDoc.CreateTextNode(Chr(13) & Chr(10)))
+        FolderElement.AppendChild(xmlDoc.CreateTextNode(ControlChars.CrLf))
 
         'row
         Dim k As Integer = 3
 
 
-        Do Until CStr(xlApp.ActiveSheet.cells(k, 2).value) = ""
+        Do Until CStr(xlBook.ActiveSheet.cells(k, 2).value) = ""
             'Placemark
             Dim PlacemarkElement As System.Xml.XmlElement
             PlacemarkElement = xmlDoc.CreateNode(
@@ -316,7 +312,7 @@ System.Xml.XmlNodeType.Element,
 "Placemark",
 XML_NAMESPACE
 )
-            PlacemarkElement.AppendChild(xmlDoc.CreateTextNode(Chr(13) & Chr(10)))
+            PlacemarkElement.AppendChild(xmlDoc.CreateTextNode(ControlChars.CrLf))
 
 
             'name
@@ -326,8 +322,8 @@ System.Xml.XmlNodeType.Element,
 "name",
 XML_NAMESPACE
 )
-            NAMEElement.InnerText = xlApp.ActiveSheet.cells(k, 3).value
-            NAMEElement.AppendChild(xmlDoc.CreateTextNode(Chr(13) & Chr(10)))
+            NAMEElement.InnerText = xlBook.ActiveSheet.cells(k, 3).value
+            NAMEElement.AppendChild(xmlDoc.CreateTextNode(ControlChars.CrLf))
             'description
             Dim DESCElement As System.Xml.XmlElement
             DESCElement = xmlDoc.CreateNode(
@@ -335,30 +331,30 @@ System.Xml.XmlNodeType.Element,
 "description",
 XML_NAMESPACE
 )
-            DESCElement.InnerText = CStr(xlApp.ActiveSheet.cells(k, 4).value) & "　　" & CStr(xlApp.ActiveSheet.cells(k, 7).value) & "　　" & CStr(xlApp.ActiveSheet.cells(k, 8).value)
+            DESCElement.InnerText = CStr(xlBook.ActiveSheet.cells(k, 4).value) & "　　" & CStr(xlBook.ActiveSheet.cells(k, 7).value) & "　　" & CStr(xlBook.ActiveSheet.cells(k, 8).value)
 
-            DESCElement.AppendChild(xmlDoc.CreateTextNode(Chr(13) & Chr(10)))
+            DESCElement.AppendChild(xmlDoc.CreateTextNode(ControlChars.CrLf))
 
 
             'coordinates
-            Dim LATElement As System.Xml.XmlElement
-            Dim HEIElement As System.Xml.XmlElement
-            HEIElement = xmlDoc.CreateNode(
+            Dim CoordinatesElement As System.Xml.XmlElement
+            Dim PointElement As System.Xml.XmlElement
+            PointElement = xmlDoc.CreateNode(
 System.Xml.XmlNodeType.Element,
 "Point",
 XML_NAMESPACE
 )
-            HEIElement.AppendChild(xmlDoc.CreateTextNode(Chr(13) & Chr(10)))
+            PointElement.AppendChild(xmlDoc.CreateTextNode(ControlChars.CrLf))
 
-            LATElement = xmlDoc.CreateNode(
+            CoordinatesElement = xmlDoc.CreateNode(
 System.Xml.XmlNodeType.Element,
 "coordinates",
 XML_NAMESPACE
 )
-            LATElement.InnerText = CStr(xlApp.ActiveSheet.cells(k, 6).value) & "," & CStr(xlApp.ActiveSheet.cells(k, 5).value)
-            LATElement.AppendChild(xmlDoc.CreateTextNode(Chr(13) & Chr(10)))
-            HEIElement.AppendChild(
-LATElement
+            CoordinatesElement.InnerText = CStr(xlBook.ActiveSheet.cells(k, 6).value) & "," & CStr(xlBook.ActiveSheet.cells(k, 5).value)
+            CoordinatesElement.AppendChild(xmlDoc.CreateTextNode(ControlChars.CrLf))
+            PointElement.AppendChild(
+CoordinatesElement
 )
 
             PlacemarkElement.AppendChild(
@@ -368,7 +364,7 @@ NAMEElement
 DESCElement
 )
             PlacemarkElement.AppendChild(
-HEIElement
+PointElement
 )
 
             FolderElement.AppendChild(

@@ -12,7 +12,7 @@ Public Class Form1Tests
     End Function
 
     Shared Function Cell(f As Form1, row As Integer, column As Integer) As String
-        Return CStr(Field(f, "xlApp").ActiveSheet.cells(row, column).value)
+        Return CStr(Field(f, "xlBook").ActiveSheet.cells(row, column).value)
     End Function
 
     <Fact>
