@@ -7,10 +7,6 @@ Imports System.Text
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' ByRef lets the Finally block set the caller's own variable to Nothing, even when the release
-    ''' call throws.
-    ''' </summary>
     Shared Sub MRComObject(Of T As Class)(ByRef objCom As T, Optional force As Boolean = False)
         'T型をclassに制限
         If objCom Is Nothing Then Exit Sub
@@ -18,8 +14,6 @@ Partial Public Class Form1
             'COMオブジェクトでない場合例外が発生するので、
             'Try～Catchを使っても良い
             If Runtime.InteropServices.Marshal.IsComObject(objCom) Then
-                ' With force, FinalReleaseComObject drops every runtime reference to the COM
-                ' object at once. Otherwise only one reference is released.
                 If force Then
                     '強制的に解放する場合
                     Runtime.InteropServices.Marshal.FinalReleaseComObject(objCom)
@@ -97,7 +91,6 @@ Partial Public Class Form1
         ' After this ChDir, every relative path in the program resolves under the FTP folder.
         ChDir(Application.StartupPath & "\FTP")
         Dim myID As Long
-        ' Shell returns a process ID, and 0 means the program did not start.
         myID = Shell(Application.StartupPath & "\FTP\Ftp_del.exe", vbMinimizedFocus)
         If myID = 0 Then
             MsgBox("起動に失敗しました")
@@ -189,7 +182,6 @@ Partial Public Class Form1
     Private Sub 領域再表示ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 領域再表示ToolStripMenuItem.Click
         '画面2を作成し表示
         form2Instance = New Form2
-        ' An owned form stays above its owner and minimizes and closes along with it.
         Me.AddOwnedForm(form2Instance)
         form2Instance.Show()
     End Sub

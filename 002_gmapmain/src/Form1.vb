@@ -10,11 +10,7 @@ Partial Public Class Form1
     'Form はコンポーネント一覧をクリーンアップするために dispose をオーバーライドします。
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' The Finally makes sure the base form still releases its window handle and child controls
-        ' even if disposing the component container throws.
         Try
-            ' components stays Nothing when the designer added no non-control components, so it
-            ' must be checked; when disposing is False, managed objects are left alone.
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
@@ -409,10 +405,6 @@ Partial Public Class Form1
 
     End Sub
 
-    ''' <summary>
-    ''' WithEvents lets Handles clauses in the partial class bind to these controls; assigning a new
-    ''' instance to a field moves those handlers to the new object.
-    ''' </summary>
     Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
@@ -456,20 +448,11 @@ Partial Public Class Form1
     Private form3Instance As Form3
     Dim Coutdata As Integer
     Dim mycolor() As String
-    ''' <summary>
-    ''' With no As clause, this field is typed Object and takes any value.
-    ''' </summary>
     Dim mypass
     Dim mypath As String
     Dim bmp As Bitmap
-    ''' <summary>
-    ''' With no As clause, this field is typed Object and takes any value.
-    ''' </summary>
     Dim password
     Dim 出発地点名 As String
-    ''' <summary>
-    ''' The start coordinates are held as String, so they must be converted before any numeric use.
-    ''' </summary>
     Dim 出発緯度 As String
     Dim 出発経度 As String
 
